@@ -8,6 +8,7 @@ Namespace ASP
     <System.Runtime.CompilerServices.CompilerGlobalScope()>
     Public Class emr_deathdetails_aspx
         Inherits Global.EMR_DeathDetails
+        Implements System.Web.SessionState.IRequiresSessionState
 
         Private Shared initialized As Boolean
         Private Shared stringResource As Object
