@@ -119,6 +119,16 @@ Public Class DeathDetailsPageTests
     End Sub
 
     <Fact>
+    Public Sub AFailingSaveIsLogged()
+        Dim log As String = IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "../../../../../src/App_Data/ErrorLog.txt")
+        IO.File.Delete(log)
+        Dim nurse As New Browser("U01")
+        nurse.Open(Admission)
+        Assert.DoesNotContain("ShowSuccess();", nurse.Post(Entry(New Dictionary(Of String, String) From {{"hidDRSLNO", "none"}})))
+        Assert.Contains("Method : SaveDetail", IO.File.ReadAllText(log))
+    End Sub
+
+    <Fact>
     Public Sub DeletingTheEntryClearsTheForm()
         Dim nurse As Browser = Saved()
         Assert.Contains("ShowError('Info','Death Entry Deleted');", nurse.Post(New Dictionary(Of String, String) From {{"btnCancel", "Delete [Alt+L]"}}))
