@@ -43,7 +43,7 @@ Partial Class EMR_DeathDetails
 
         If dtChkOpn.Rows.Count > 0 Then
             If dtChkOpn.Rows(0)("USER_OPEN") <> HttpContext.Current.Session("UserCode") Then
-                objGenFn.RunScript(Me, "ShowError('Warning','This Discharge Summary is already opened by " & dtChkOpn.Rows(0)("UserName") & " Cannot change until that user closed.');", True)
+                objGenFn.RunScript(Me, "ShowError('Warning','This Discharge Summary is already opened by " & HttpUtility.JavaScriptStringEncode(dtChkOpn.Rows(0)("UserName")) & " Cannot change until that user closed.');", True)
                 objGenFn.RunScript(Me, "$('input, select,  textarea,#btSave,#btnCancel').attr('disabled','disabled');", True)
             End If
 
@@ -231,6 +231,7 @@ Partial Class EMR_DeathDetails
         Catch ex As Exception
             _genfun.AddToLogFile("Method : " & System.Reflection.MethodBase.GetCurrentMethod().Name + " , Exception: " + _
             ex.Message + " Exception Path : " + System.Web.HttpContext.Current.Request.RawUrl, ex, "", "")
+            RunScript("ShowError('Warning','Unable to Save Death Entry.');", False)
         End Try
     End Sub
 

@@ -6,7 +6,7 @@ Public Class DeathDetailsPageTests
     Private Const Disables As String = "$('input, select,  textarea,#btSave,#btnCancel').attr('disabled','disabled');"
 
     Public Sub New()
-        Sql("DELETE FROM death_details; UPDATE discharge_summary SET user_open = NULL, tr_slno = NULL, do_code = NULL")
+        Sql("DELETE FROM death_details; UPDATE discharge_summary SET user_open = NULL, tr_slno = NULL, do_code = NULL; UPDATE users SET user_name = 'Nurse Deepa' WHERE user_code = 'U01'")
     End Sub
 
     Private Shared Function Sql(ByVal Text As String) As Object
@@ -160,6 +160,8 @@ Public Class DeathDetailsPageTests
         doctor.Open(Admission)
         Assert.Contains("ShowError('Warning','This Discharge Summary is already opened by Nurse Deepa Cannot change until that user closed.');", doctor.Page)
         Assert.Contains(Disables, doctor.Page)
+        Sql("UPDATE users SET user_name = 'Nurse D''Souza' WHERE user_code = 'U01'")
+        Assert.Contains("already opened by Nurse D\u0027Souza Cannot", doctor.Open(Admission))
 
         nurse.Post(New Dictionary(Of String, String) From {{"__EVENTTARGET", "btnDSUser"}})
         Assert.Equal(DBNull.Value, Sql("SELECT user_open FROM discharge_summary WHERE ip_no = 'IP1001'"))
