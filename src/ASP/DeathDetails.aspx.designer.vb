@@ -81,8 +81,7 @@ Namespace ASP
 
         <DebuggerNonUserCode()>
         Private Function BuildTitle() As HtmlTitle
-            Dim title As New HtmlTitle()
-            Return title
+            Return New HtmlTitle()
         End Function
 
         <DebuggerNonUserCode()>
@@ -282,38 +281,27 @@ Namespace ASP
         Private Sub BuildDetailsTemplate(ctrl As Control)
             Dim parser As IParserAccessor = ctrl
             parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(9889, 500, True))
-            Dim dateInput As HtmlInputText = BuildTxtDate()
-            parser.AddParsedSubObject(dateInput)
+            parser.AddParsedSubObject(BuildTxtDate())
             parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(10389, 310, True))
-            Dim declaredByInput As HtmlInputText = BuildTxtDeclaredby()
-            parser.AddParsedSubObject(declaredByInput)
+            parser.AddParsedSubObject(BuildTxtDeclaredby())
             parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(10699, 314, True))
-            Dim immediateCause As HtmlTextArea = BuildTxtImmdCause()
-            parser.AddParsedSubObject(immediateCause)
+            parser.AddParsedSubObject(BuildTxtImmdCause())
             parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(11013, 315, True))
-            Dim antecedentCause As HtmlTextArea = BuildTxtAntecedentCause()
-            parser.AddParsedSubObject(antecedentCause)
+            parser.AddParsedSubObject(BuildTxtAntecedentCause())
             parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(11328, 315, True))
-            Dim underlyingCause As HtmlTextArea = BuildTxtUnderlyingCause()
-            parser.AddParsedSubObject(underlyingCause)
+            parser.AddParsedSubObject(BuildTxtUnderlyingCause())
             parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                                </td>" & vbCrLf & "                            </tr>" & vbCrLf & "                        </table>" & vbCrLf & "                        "))
-            Dim docCode As HtmlInputHidden = BuildHidDocCode()
-            parser.AddParsedSubObject(docCode)
+            parser.AddParsedSubObject(BuildHidDocCode())
             parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                        "))
-            Dim pageMode As HtmlInputHidden = BuildHidPageMode()
-            parser.AddParsedSubObject(pageMode)
+            parser.AddParsedSubObject(BuildHidPageMode())
             parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                        "))
-            Dim drSlNo As HtmlInputHidden = BuildHidDRSLNO()
-            parser.AddParsedSubObject(drSlNo)
+            parser.AddParsedSubObject(BuildHidDRSLNO())
             parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                        "))
-            Dim admitDate As HtmlInputHidden = BuildHidAdmitDate()
-            parser.AddParsedSubObject(admitDate)
+            parser.AddParsedSubObject(BuildHidAdmitDate())
             parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                        "))
-            Dim admitTime As HtmlInputHidden = BuildHidAdmitTime()
-            parser.AddParsedSubObject(admitTime)
+            parser.AddParsedSubObject(BuildHidAdmitTime())
             parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                        "))
-            Dim dataFrom As HtmlInputHidden = BuildHidDataFrom()
-            parser.AddParsedSubObject(dataFrom)
+            parser.AddParsedSubObject(BuildHidDataFrom())
             parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                    </div>" & vbCrLf & "                "))
         End Sub
 
@@ -358,11 +346,9 @@ Namespace ASP
         Private Sub BuildButtonsTemplate(ctrl As Control)
             Dim parser As IParserAccessor = ctrl
             parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                    "))
-            Dim saveButton As Button = BuildBtSave()
-            parser.AddParsedSubObject(saveButton)
+            parser.AddParsedSubObject(BuildBtSave())
             parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                    "))
-            Dim cancelButton As Button = BuildBtnCancel()
-            parser.AddParsedSubObject(cancelButton)
+            parser.AddParsedSubObject(BuildBtnCancel())
             parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                "))
         End Sub
 
@@ -392,20 +378,15 @@ Namespace ASP
             form.ID = "deathdetails"
             Dim parser As IParserAccessor = form
             parser.AddParsedSubObject(New LiteralControl(vbCrLf & "    "))
-            Dim manager As ScriptManager = BuildScriptManager2()
-            parser.AddParsedSubObject(manager)
+            parser.AddParsedSubObject(BuildScriptManager2())
             parser.AddParsedSubObject(New LiteralControl(vbCrLf & "    "))
-            Dim progress As UpdateProgress = BuildUpdateProgress1()
-            parser.AddParsedSubObject(progress)
+            parser.AddParsedSubObject(BuildUpdateProgress1())
             parser.AddParsedSubObject(New LiteralControl(vbCrLf & "    <div id=""divDeathdet"">" & vbCrLf & "        <div id=""SummaryDiv"" style=""width: 100%; height: 100%; padding: 2px !important; box-sizing: border-box;" & vbCrLf & "            margin-top: 36px"">" & vbCrLf & "            "))
-            Dim detailsPanel As UpdatePanel = BuildUpdatepanel2()
-            parser.AddParsedSubObject(detailsPanel)
+            parser.AddParsedSubObject(BuildUpdatepanel2())
             parser.AddParsedSubObject(New LiteralControl(vbCrLf & "        </div>" & vbCrLf & "        <div id=""divButtons"" class=""LGBorder LGShadow"" style=""position: fixed; bottom: -4px;" & vbCrLf & "            left: 0px; background-color: #f1f1f1; width: 100%; padding: 10px; text-align: right;"">" & vbCrLf & "            "))
-            Dim buttonsPanel As UpdatePanel = BuildUpdatepanel1()
-            parser.AddParsedSubObject(buttonsPanel)
+            parser.AddParsedSubObject(BuildUpdatepanel1())
             parser.AddParsedSubObject(New LiteralControl(vbCrLf & "        </div>" & vbCrLf & "    </div>" & vbCrLf & "    "))
-            Dim userButton As HtmlInputButton = BuildBtnDSUser()
-            parser.AddParsedSubObject(userButton)
+            parser.AddParsedSubObject(BuildBtnDSUser())
             parser.AddParsedSubObject(New LiteralControl(vbCrLf & "    <div id=""divSaveMessage"" style="""">" & vbCrLf & "        Data saved successfully" & vbCrLf & "    </div>" & vbCrLf & "    <div id=""divErrorMessage"" style="""">" & vbCrLf & "    </div>" & vbCrLf & "    "))
             Return form
         End Function
@@ -415,14 +396,11 @@ Namespace ASP
             InitializeCulture()
             Dim parser As IParserAccessor = ctrl
             parser.AddParsedSubObject(New LiteralControl(vbCrLf & vbCrLf & "<!DOCTYPE html PUBLIC ""-//W3C//DTD XHTML 1.0 Transitional//EN"" ""http://www.w3.org/TR/xhtml1/DTD/xhtml1-transitional.dtd"">" & vbCrLf & "<html xmlns=""http://www.w3.org/1999/xhtml"">" & vbCrLf))
-            Dim head As HtmlHead = BuildHead()
-            parser.AddParsedSubObject(head)
+            parser.AddParsedSubObject(BuildHead())
             parser.AddParsedSubObject(New LiteralControl(vbCrLf & "<body>" & vbCrLf & "    <div class=""TitleDisplay"">" & vbCrLf & "        Death Details "))
-            Dim entryDateSpan As HtmlGenericControl = BuildEntryDate()
-            parser.AddParsedSubObject(entryDateSpan)
+            parser.AddParsedSubObject(BuildEntryDate())
             parser.AddParsedSubObject(New LiteralControl(vbCrLf & "    </div>" & vbCrLf & "    "))
-            Dim form As HtmlForm = BuildDeathDetailsForm()
-            parser.AddParsedSubObject(form)
+            parser.AddParsedSubObject(BuildDeathDetailsForm())
             parser.AddParsedSubObject(New LiteralControl(vbCrLf & "</body>" & vbCrLf & "</html>" & vbCrLf))
         End Sub
 
