@@ -10,17 +10,16 @@ Partial Class EMR_DeathDetails
     Dim _genfun As New GenFunction
 
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
-        Dim dsChkOpn As New DataTable
+        Dim dsChkOpn As DataTable
         Dim objDschgsumBll As New DischargeSummaryBLL
         Dim AdmitDate As String
         Dim dtChkOpn As DataTable
         Dim AdmitDateTime As DateTime
-        Dim objGenFn As New GenFunction
 
         If Not IsPostBack Then
             RunScript("$('#txtDate').focus();", True)
 
-            Dim bupdate As Boolean = objDschgsumBll.UpdateTrslno(Request.Item("TrSlno"), Request.Item("IpNo"), Request.Item("DoCode"))
+            objDschgsumBll.UpdateTrslno(Request.Item("TrSlno"), Request.Item("IpNo"), Request.Item("DoCode"))
 
             LoadDeathDetails()
             AdmitDate = Request.Item("AdmitDate")
@@ -33,18 +32,17 @@ Partial Class EMR_DeathDetails
         dsChkOpn = objDschgsumBll.GetDischargeSummary(Request("IPNO"), Request("CVSLNO"), Request("TRSLNo"), "")
         If dsChkOpn IsNot Nothing AndAlso dsChkOpn.Rows.Count > 0 Then
             If dsChkOpn.Rows(0)("DSC_APPROVAL") = "Y" Then
-                objGenFn.RunScript(Me, "$('input, select,  textarea,#btSave,#btnCancel').attr('disabled','disabled');", True)
+                _genfun.RunScript(Me, "$('input, select,  textarea,#btSave,#btnCancel').attr('disabled','disabled');", True)
             End If
         End If
 
         Dim objIpDisBll As New IPDischargeBLL
-        dtChkOpn = New DataTable
         dtChkOpn = objIpDisBll.CheckDSOpenUser(Request.Item("Pt_No"), Request.Item("IPNO"), Request.Item("CvSlno"), "")
 
         If dtChkOpn.Rows.Count > 0 Then
             If dtChkOpn.Rows(0)("USER_OPEN") <> HttpContext.Current.Session("UserCode") Then
-                objGenFn.RunScript(Me, "ShowError('Warning','This Discharge Summary is already opened by " & HttpUtility.JavaScriptStringEncode(dtChkOpn.Rows(0)("UserName")) & " Cannot change until that user closed.');", True)
-                objGenFn.RunScript(Me, "$('input, select,  textarea,#btSave,#btnCancel').attr('disabled','disabled');", True)
+                _genfun.RunScript(Me, "ShowError('Warning','This Discharge Summary is already opened by " & HttpUtility.JavaScriptStringEncode(dtChkOpn.Rows(0)("UserName")) & " Cannot change until that user closed.');", True)
+                _genfun.RunScript(Me, "$('input, select,  textarea,#btSave,#btnCancel').attr('disabled','disabled');", True)
             End If
 
         End If
@@ -53,9 +51,8 @@ Partial Class EMR_DeathDetails
     Protected Sub btnDSUser_ServerClick(sender As Object, e As EventArgs) Handles btnDSUser.ServerClick
 
         Dim objIpDisBll As New IPDischargeBLL
-        Dim dtChkOpn As New DataTable
 
-        dtChkOpn = objIpDisBll.CheckDSOpenUser(Request.Item("Pt_No"), Request.Item("IPNO"), Request.Item("CvSlno"), "C")
+        objIpDisBll.CheckDSOpenUser(Request.Item("Pt_No"), Request.Item("IPNO"), Request.Item("CvSlno"), "C")
 
     End Sub
 
@@ -93,7 +90,7 @@ Partial Class EMR_DeathDetails
             End If
             hidPageMode.Value = "E"
             EnableEditting(True)
-        ElseIf CType(Request("DeathEntry"), String) = "Y" Then
+        ElseIf Request("DeathEntry") = "Y" Then
             EnableEditting(False)
         End If
     End Sub
@@ -127,7 +124,7 @@ Partial Class EMR_DeathDetails
         Dim objDeathBLL As New DeathDetailsBLL
 
         Dim obj As New DischargeDiagnosisBLL
-        Dim dtdischg As New DataTable
+        Dim dtdischg As DataTable
         Dim AdmitDate As String = ""
         Dim AdmitDateTime As DateTime
 
