@@ -10,7 +10,7 @@ Partial Class EMR_DeathDetails
     Dim _genfun As New GenFunction
 
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
-        Dim dsChkOpn As DataTable
+        Dim dtDischargeSummary As DataTable
         Dim objDschgsumBll As New DischargeSummaryBLL
         Dim AdmitDate As String
         Dim dtChkOpn As DataTable
@@ -29,9 +29,9 @@ Partial Class EMR_DeathDetails
         End If
 
         'get Discharge summary 
-        dsChkOpn = objDschgsumBll.GetDischargeSummary(Request("IPNO"), Request("CVSLNO"), Request("TRSLNo"), "")
-        If dsChkOpn IsNot Nothing AndAlso dsChkOpn.Rows.Count > 0 Then
-            If dsChkOpn.Rows(0)("DSC_APPROVAL") = "Y" Then
+        dtDischargeSummary = objDschgsumBll.GetDischargeSummary(Request("IPNO"), Request("CVSLNO"), Request("TRSLNo"), "")
+        If dtDischargeSummary IsNot Nothing AndAlso dtDischargeSummary.Rows.Count > 0 Then
+            If dtDischargeSummary.Rows(0)("DSC_APPROVAL") = "Y" Then
                 _genfun.RunScript(Me, "$('input, select,  textarea,#btSave,#btnCancel').attr('disabled','disabled');", True)
             End If
         End If
@@ -123,7 +123,7 @@ Partial Class EMR_DeathDetails
         Dim objDeathDtls As New Cylaza.Mediware.CAS.Core.DeathDetailsDto
         Dim objDeathBLL As New DeathDetailsBLL
 
-        Dim obj As New DischargeDiagnosisBLL
+        Dim objDiagnosisBll As New DischargeDiagnosisBLL
         Dim dtdischg As DataTable
         Dim AdmitDate As String = ""
         Dim AdmitDateTime As DateTime
@@ -135,7 +135,7 @@ Partial Class EMR_DeathDetails
 
                 'validation date of death
                 'get admission date
-                dtdischg = obj.GetIPadmissDischarge(Request.Item("IpNo"))
+                dtdischg = objDiagnosisBll.GetIPadmissDischarge(Request.Item("IpNo"))
                 If dtdischg.Rows.Count > 0 Then
                     AdmitDate = dtdischg.Rows(0)("Admitdate")
                 End If
@@ -243,7 +243,7 @@ Partial Class EMR_DeathDetails
         CancelDeathEntry()
     End Sub
     Public Sub CancelDeathEntry()
-        Dim objDeathDtls As New DeathDetailsBLL
+        Dim objDeathBLL As New DeathDetailsBLL
         Dim bResult As Boolean = False
         Dim DeathDate As DateTime
         If hidDRSLNO.Value <> "" Then
@@ -253,7 +253,7 @@ Partial Class EMR_DeathDetails
                 _genfun.RunScript(Me, "ShowError('Warning',' Date of Death cannot be blank');", True)
                 Exit Sub
             End If
-            bResult = objDeathDtls.DeleteDeathEntry(hidDRSLNO.Value, Request.Item("PT_NO"), Session("UserCode"), DeathDate)
+            bResult = objDeathBLL.DeleteDeathEntry(hidDRSLNO.Value, Request.Item("PT_NO"), Session("UserCode"), DeathDate)
         End If
         If bResult Then
             ClearControls()
